@@ -35,7 +35,13 @@ Friend Class CApp
     Public Delegate Sub CallbackProcReceipt(ByVal nTransactionNumber As Integer)
     Private m_cbFuncReceiptCB As CallbackProcReceipt = Nothing
 
-    Public Delegate Sub CallbackProcEndorse()
+    ' --- Call back process of "SetPhysicalEndorseCallback"  ---
+    Public Delegate Sub CallbackProcPhysicalEndorse(ByVal unTransactionNumber As UInteger)
+    Private m_cbFuncPhysicalEndorseCB As CallbackProcPhysicalEndorse = Nothing
+
+    ' --- Call back process of "SetElectronicEndorseCallback"  ---
+    Public Delegate Sub CallbackProcElectronicEndorse()
+    Private m_cbFuncElectronicEndorseCB As CallbackProcElectronicEndorse = Nothing
 
     Private m_objProperty As CProperty = Nothing
     Private m_objScan As CScan = Nothing
@@ -222,6 +228,36 @@ Friend Class CApp
 
     End Sub
 
+    Public Sub SetEndorseParam(ByRef objEndorseParam As CEndorseParam)
+        If Not objEndorseParam Is Nothing Then
+            m_objProperty.SetEndorseType(objEndorseParam.GetEndorseType())
+            m_objProperty.SetPrintText(objEndorseParam.GetPrintText())
+            m_objProperty.SetPrintImage(objEndorseParam.GetPrintImage())
+        End If
+    End Sub
+
+    Public Sub GetEndorseParam(ByRef objEndorseParam As CEndorseParam)
+        If Not objEndorseParam Is Nothing Then
+            objEndorseParam.SetEndorseType(m_objProperty.GetEndorseType())
+            objEndorseParam.SetPrintText(m_objProperty.GetPrintText())
+            objEndorseParam.SetPrintImage(m_objProperty.GetPrintImage())
+        End If
+    End Sub
+
+    Public Sub SetOptionParam(ByRef objOptionParam As COptionParam)
+        If Not objOptionParam Is Nothing Then
+            m_objProperty.SetEndorsePrintMode(objOptionParam.GetEndorsePrintMode())
+            m_objProperty.SetPrnDataUnreceiveCancel(objOptionParam.GetPrnDataUnreceiveCancel())
+        End If
+    End Sub
+
+    Public Sub GetOptionParam(ByRef objOptionParam As COptionParam)
+        If Not objOptionParam Is Nothing Then
+            objOptionParam.SetEndorsePrintMode(m_objProperty.GetEndorsePrintMode())
+            objOptionParam.SetPrnDataUnreceiveCancel(m_objProperty.GetPrnDataUnreceiveCancel())
+        End If
+    End Sub
+
     ''' <summary>
     ''' The steps run in a fixed order and stop at the first failure, returning its code. Settings
     ''' applied before that step stay applied.
@@ -361,9 +397,17 @@ Friend Class CApp
         Return m_objImage.GetCashersCheckImage(pCCImageResult)
     End Function
 
+    Public Sub SetPhysicalEndorseCallback(ByVal cbPhysicalEndorseCB As CallbackProcPhysicalEndorse)
+        m_cbFuncPhysicalEndorseCB = cbPhysicalEndorseCB
+    End Sub
+
+    Public Sub SetElectronicEndorseCallback(ByVal cbElectronicEndorseCB As CallbackProcElectronicEndorse)
+        m_cbFuncElectronicEndorseCB = cbElectronicEndorseCB
+    End Sub
+
     ''' <summary>
-    ''' Only cashier's check and receipt printing react here. Other operation types ignore the
-    ''' event.
+    ''' Cashier's check and receipt printing react here, and a check scan with endorsement on.
+    ''' Card scans ignore the event.
     ''' </summary>
     Private Sub StartEndorsement(ByVal nTransactionNumber As Integer, ByVal strPortName As String)
         If m_byExecType = EXEC_PRINT_CAHSHERSCHECK Then
@@ -373,6 +417,12 @@ Friend Class CApp
                 ' The caller gets the number reported with this event and can pass it to
                 ' PrintReceiptFunction.
                 m_cbFuncReceiptCB(nTransactionNumber)
+            ElseIf m_byExecType = EXEC_SCAN_CHECK Then
+                If m_objProperty.GetEndorseType() = PrintingStation.PRINT_MAGNET Then
+                    m_cbFuncPhysicalEndorseCB(CUInt(nTransactionNumber))
+                ElseIf m_objProperty.GetEndorseType() = PrintingStation.PRINT_STAPLE Then
+                    m_cbFuncElectronicEndorseCB()
+                End If
             End If
         End If
     End Sub
@@ -461,6 +511,18 @@ Friend Class CApp
 
     Public Function IsRollPaperSupported() As Boolean
         Return m_objPrint.IsRollPaperSupported()
+    End Function
+
+    Public Function LoadEndorseFile() As ErrorCode
+        Return m_objPrint.LoadEndorseFile()
+    End Function
+
+    Public Function PhysicalEndorseFunction(ByVal unTransactionNumber As UInteger) As ErrorCode
+        Return m_objPrint.PhysicalEndorseFunction(unTransactionNumber)
+    End Function
+
+    Public Function ElectronicEndorseFunction() As ErrorCode
+        Return m_objPrint.ElectronicEndorseFunction()
     End Function
 
 

@@ -18,6 +18,12 @@ Public Class StructByStep
 
     Public bIsRollPaperSupported As Boolean = True
 
+    Public nRadio_PrintType As Integer = 0
+    Public nRadio_PrintMode As Integer = 0
+    Public bCheck_Endorsement_PrintText As Boolean = False
+    Public bCheck_Endorsement_PrintImage As Boolean = False
+    Public bCheck_Endorsement_PrnDataUnreceiveCancel As Boolean = False
+
     ''' <summary>
     ''' Copies each field from sData into this instance; a field added to the class but not listed
     ''' here keeps its old value.
@@ -40,6 +46,12 @@ Public Class StructByStep
         byNumeric_Ptinting_Number = sData.byNumeric_Ptinting_Number
 
         bIsRollPaperSupported = sData.bIsRollPaperSupported
+
+        nRadio_PrintType = sData.nRadio_PrintType
+        nRadio_PrintMode = sData.nRadio_PrintMode
+        bCheck_Endorsement_PrintText = sData.bCheck_Endorsement_PrintText
+        bCheck_Endorsement_PrintImage = sData.bCheck_Endorsement_PrintImage
+        bCheck_Endorsement_PrnDataUnreceiveCancel = sData.bCheck_Endorsement_PrnDataUnreceiveCancel
     end sub
 
 End Class

@@ -97,18 +97,17 @@ Public Class TMS9000SampleForm
 
             Case com.epson.bank.driver.ErrorCode.ERR_PAPER_JAM
                 If m_objConfigData.nRadio_ScanningMedia = 0 Then
-                    ' The prompt repeats until all three status bits (262144, 1073741824 and
-                    ' 2097152) are set at the same time. If any one of them is missing, the user
-                    ' is asked again.
+                    ' The prompt repeats while any of the three jam bits (262144, 1073741824 and
+                    ' 2097152) is still set.
                     Do
                         'Error Message to inform the user to remove jammed paper.
                         System.Windows.Forms.MessageBox.Show("Paper jam occurred." + ChrW(13) + ChrW(10) + "Remove jammed paper and then click OK.", "Paper Jam Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                         'Retrieve the status of the device.
                         Call m_objDriverControl.GetDeviceStatus(objASB)
 
-                    Loop While ((objASB And 262144) <> 262144 Or _
-                    (objASB And 1073741824) <> 1073741824 Or _
-                    (objASB And 2097152) <> 2097152)
+                    Loop While ((objASB And 262144) = 262144 Or _
+                    (objASB And 1073741824) = 1073741824 Or _
+                    (objASB And 2097152) = 2097152)
 
                     Call m_objDriverControl.CancelError()
                 Else

@@ -21,6 +21,7 @@ Namespace com.epson.bank.driver
         Private Class Document
             Public Number As Integer
             Public Name As String
+            Public Pocket As String
             Public Front As Bitmap
             Public Back As Bitmap
             Public ElectronicBack As Bitmap = Nothing
@@ -147,10 +148,11 @@ Namespace com.epson.bank.driver
         ''' device.ini is read at every call, so it can be edited while a program runs.
         ''' </summary>
         Private Function ReadSetting(ByVal strKey As String, ByVal nDefault As Integer) As Integer
-            If m_strDir Is Nothing OrElse Not File.Exists(Path.Combine(m_strDir, "device.ini")) Then
+            Dim strDir As String = m_strDir
+            If strDir Is Nothing OrElse Not File.Exists(Path.Combine(strDir, "device.ini")) Then
                 Return nDefault
             End If
-            For Each strLine As String In File.ReadAllLines(Path.Combine(m_strDir, "device.ini"))
+            For Each strLine As String In File.ReadAllLines(Path.Combine(strDir, "device.ini"))
                 Dim astrPart() As String = strLine.Split("="c)
                 If astrPart.Length = 2 AndAlso String.Equals(astrPart(0).Trim(), strKey, StringComparison.OrdinalIgnoreCase) Then
                     Return Integer.Parse(astrPart(1).Trim())
@@ -391,10 +393,16 @@ Namespace com.epson.bank.driver
                 Return Nothing
             End If
 
+            ' The folder is kept here, so that a close while waiting ends the wait at the cancel check.
+            Dim strFeeder As String = Path.Combine(m_strDir, "feeder")
             Dim dtEnd As DateTime = DateTime.Now.AddSeconds(ReadSetting("Timeout", 10))
             Do
+                If m_bCancel Then
+                    eResult = ErrorCode.ERR_ABORT
+                    Return Nothing
+                End If
                 Dim astrFront As New List(Of String)
-                For Each strFile As String In Directory.GetFiles(Path.Combine(m_strDir, "feeder"))
+                For Each strFile As String In Directory.GetFiles(strFeeder)
                     Dim strName As String = Path.GetFileName(strFile)
                     If Not strName.StartsWith(".") AndAlso Not strName.EndsWith(".micr") AndAlso Not Path.GetFileNameWithoutExtension(strName).EndsWith(".back") Then
                         astrFront.Add(strFile)
@@ -403,10 +411,6 @@ Namespace com.epson.bank.driver
                 If astrFront.Count > 0 Then
                     astrFront.Sort(StringComparer.Ordinal)
                     Return TakeDocument(astrFront(0))
-                End If
-                If m_bCancel Then
-                    eResult = ErrorCode.ERR_ABORT
-                    Return Nothing
                 End If
                 If DateTime.Now > dtEnd Then
                     eResult = ErrorCode.ERR_PAPERINSERT_TIMEOUT
@@ -422,6 +426,7 @@ Namespace com.epson.bank.driver
             m_nTransactionNumber += 1
             objDocument.Number = m_nTransactionNumber
             objDocument.Name = Path.GetFileName(strBase)
+            objDocument.Pocket = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(strFront)), "pocket")
             objDocument.Front = LoadPicture(strFront)
             Dim astrBack() As String = Directory.GetFiles(Path.GetDirectoryName(strFront), objDocument.Name + ".back.*")
             If astrBack.Length > 0 Then
@@ -503,7 +508,7 @@ Namespace com.epson.bank.driver
         End Sub
 
         Private Sub Eject(ByVal objDocument As Document)
-            Dim strBase As String = Path.Combine(m_strDir, "pocket", objDocument.Number.ToString("000") + "_" + objDocument.Name)
+            Dim strBase As String = Path.Combine(objDocument.Pocket, objDocument.Number.ToString("000") + "_" + objDocument.Name)
             objDocument.Front.Save(strBase + ".front.png", ImageFormat.Png)
             objDocument.Back.Save(strBase + ".back.png", ImageFormat.Png)
         End Sub

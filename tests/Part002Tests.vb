@@ -1,0 +1,297 @@
+Imports Part002 = TM_S9000SampleStep5.TM_S9000Sample
+
+''' <summary>
+''' Part 002's jobs, each run from its window as Program opens it, against a device folder.
+''' </summary>
+Public Class Part002Tests
+
+    Private Shared Function OpenWindow() As Form
+        Return Harness.Open(New Part002.TMS9000SampleForm())
+    End Function
+
+    <Fact>
+    Public Sub StartWithoutDeviceRetriesOnOkAndClosesOnCancel()
+        Using objHarness As New Harness
+            Environment.SetEnvironmentVariable("MFDEVICE_DIR", objHarness.DeviceFile("missing"))
+            Harness.RunUi(Sub()
+                              objHarness.Answer = Function(strCaption) "Cancel"
+                              Assert.Null(OpenWindow())
+                              Assert.Equal(1, objHarness.DialogCount("ERR_NO_PRINTER (-30)"))
+
+                              ' OK retries: the device is there by then.
+                              objHarness.Answer = Function(strCaption)
+                                                      Environment.SetEnvironmentVariable("MFDEVICE_DIR", objHarness.DeviceDir)
+                                                      Return "OK"
+                                                  End Function
+                              Dim objForm As Form = OpenWindow()
+                              Assert.NotNull(objForm)
+                              Assert.Equal(2, objHarness.DialogCount("ERR_NO_PRINTER (-30)"))
+                              objForm.Close()
+                          End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScanCheckShowsMicrAndImagesAndSavesThem()
+        Using objHarness As New Harness
+            objHarness.AddDocument("check", "t123456780t 9876543210o 0123 a0000012500a")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() File.Exists(objHarness.ResultFile("001_Image_Back.jpg"))))
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Back").Image IsNot Nothing))
+                              Assert.Equal("t123456780t 9876543210o 0123 a0000012500a", Harness.Find(Of TextBox)(objForm, "edtMicrText").Text)
+                              Assert.NotNull(Harness.Find(Of PictureBox)(objForm, "stImage2Front").Image)
+                              Assert.True(File.Exists(objHarness.ResultFile("001_Image_Front.jpg")))
+                              Assert.True(File.Exists(objHarness.DeviceFile("pocket/001_check.front.png")))
+                              objForm.Close()
+                          End Sub)
+            Assert.Empty(objHarness.Dialogs)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScanCheckWithoutMicrLineShowsMicrNoData()
+        Using objHarness As New Harness
+            objHarness.AddDocument("check")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of TextBox)(objForm, "edtMicrText").Text = "ERR_MICR_NODATA(-1040)"))
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Back").Image IsNot Nothing))
+                              objForm.Close()
+                          End Sub)
+            Assert.Empty(objHarness.Dialogs)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConfigurationReachesTheDriverAndCancelChangesNothing()
+        Using objHarness As New Harness
+            objHarness.AddDocument("check", "o000777o 4t091000019t 1234567890o a0000012500a")
+            Dim bReopenedRGBIR As Boolean = False
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.Configure = Sub(objDialog)
+                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioICRGBIR").PerformClick()
+                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioCDRBW").Checked = True
+                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioCDIBW").Checked = True
+                                                         Harness.Find(Of CheckBox)(objDialog, "btnCheckMISaveFile").Checked = True
+                                                         Harness.Click(objDialog, "btnOK")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              Assert.True(Harness.Find(Of PictureBox)(objForm, "stImage4IRFront").Visible)
+                              Assert.False(Harness.Find(Of PictureBox)(objForm, "stImage2Front").Visible)
+
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() File.Exists(objHarness.ResultFile("001_Image_IR_Back.tif"))))
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage4IRBack").Image IsNot Nothing))
+                              Assert.NotNull(Harness.Find(Of PictureBox)(objForm, "stImage4RGBFront").Image)
+                              Assert.True(File.Exists(objHarness.ResultFile("001_Image_Front.tif")))
+
+                              ' Cancel: the dialog shows what OK sent, and leaves it as it was.
+                              objHarness.Configure = Sub(objDialog)
+                                                         bReopenedRGBIR = Harness.Find(Of RadioButton)(objDialog, "btnRadioICRGBIR").Checked
+                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioICIR").PerformClick()
+                                                         Harness.Click(objDialog, "btnCancel")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              Assert.True(Harness.Find(Of PictureBox)(objForm, "stImage4IRFront").Visible)
+                              objForm.Close()
+                          End Sub)
+            Assert.True(bReopenedRGBIR)
+            Dim strMicr As String = File.ReadAllText(objHarness.ResultFile("001.Micr.txt"))
+            Assert.Contains("MicrTransitNumber = 091000019", strMicr)
+            Assert.Contains("MicrAccountNumber = 1234567890", strMicr)
+            Assert.Contains("MicrSerialNumber  = 000777", strMicr)
+            Assert.Contains("MicrAmount        = 0000012500", strMicr)
+            Assert.Contains("MicrEPC           = 4", strMicr)
+            Assert.Contains("MicrCheckType     = CHECK_TYPE_BUSINESS", strMicr)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScanCardGivesImagesOnly()
+        Using objHarness As New Harness
+            objHarness.AddDocument("card", "t123456780t 1o")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.Configure = Sub(objDialog)
+                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioSMCard").PerformClick()
+                                                         Harness.Click(objDialog, "btnOK")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Back").Image IsNot Nothing))
+                              Assert.Equal("", Harness.Find(Of TextBox)(objForm, "edtMicrText").Text)
+                              objForm.Close()
+                          End Sub)
+            Assert.True(File.Exists(objHarness.ResultFile("001_Image_Front.jpg")))
+            Assert.Empty(objHarness.Dialogs)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelStopsAWaitingScanAndIsRefusedWhenIdle()
+        Using objHarness As New Harness
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnScanCancel")
+                              Assert.Equal({"ERR_WITHOUT_CB (-130)|The scanner is not in operation." & vbCrLf & " Call it while the scanner is scanning."}, objHarness.Dialogs.ToArray())
+
+                              Harness.Click(objForm, "btnScan")
+                              Harness.Click(objForm, "btnScanCancel")
+                              Assert.True(Harness.WaitFor(Function() objHarness.DialogCount("ERR_ABORT (-430)") = 1))
+                              objForm.Close()
+                          End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MicrCleaningFeedsASheetOrReportsTheTimeout()
+        Using objHarness As New Harness
+            objHarness.AddDocument("cleaning")
+            objHarness.SetDevice("Timeout=1")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnMicrCleaning")
+                              Assert.True(File.Exists(objHarness.DeviceFile("pocket/001_cleaning.front.png")))
+                              Assert.Empty(objHarness.Dialogs)
+                              Harness.Click(objForm, "btnMicrCleaning")
+                              Assert.Equal(1, objHarness.DialogCount("ERR_PAPERINSERT_TIMEOUT (-300)"))
+                              objForm.Close()
+                          End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintOnCutSheetCarriesTheReceipt()
+        Using objHarness As New Harness
+            objHarness.AddDocument("sheet")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnPrint")
+                              Assert.True(Harness.WaitFor(Function() File.Exists(objHarness.DeviceFile("pocket/001_sheet.back.png"))))
+                              objForm.Close()
+                          End Sub)
+            Assert.True(Harness.HasPrint(objHarness.DeviceFile("pocket/001_sheet.front.png")))
+            Assert.False(Harness.HasPrint(objHarness.DeviceFile("pocket/001_sheet.back.png")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintCashiersChecksByQuantityAndPreviewsTheScan()
+        Using objHarness As New Harness
+            objHarness.AddDocument("check1")
+            objHarness.AddDocument("check2")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.Configure = Sub(objDialog)
+                                                         Harness.Find(Of ComboBox)(objDialog, "cmbPrintStation").SelectedIndex = 1
+                                                         Harness.Find(Of NumericUpDown)(objDialog, "udPrintingNumber").Value = 2
+                                                         Harness.Find(Of CheckBox)(objDialog, "btnCheckScanning").Checked = True
+                                                         Harness.Click(objDialog, "btnOK")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              Harness.Click(objForm, "btnPrint")
+                              Assert.True(Harness.WaitFor(Function() File.Exists(objHarness.DeviceFile("pocket/002_check2.back.png"))))
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Front").Image IsNot Nothing))
+                              objForm.Close()
+                          End Sub)
+            Assert.True(Harness.HasPrint(objHarness.DeviceFile("pocket/001_check1.front.png")))
+            Assert.True(Harness.HasPrint(objHarness.DeviceFile("pocket/002_check2.front.png")))
+            Assert.Empty(objHarness.Dialogs)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintOnRollPaperOnlyWhenTheDeviceHasIt()
+        Using objHarness As New Harness
+            Dim nStations As Integer = 0
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.Configure = Sub(objDialog)
+                                                         Harness.Find(Of ComboBox)(objDialog, "cmbPrintStation").SelectedIndex = 2
+                                                         Harness.Click(objDialog, "btnOK")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              Harness.Click(objForm, "btnPrint")
+                              Assert.True(File.Exists(objHarness.DeviceFile("roll/001_roll.png")))
+
+                              objHarness.SetDevice("Status=4096")
+                              Harness.Click(objForm, "btnPrint")
+                              Assert.Equal(1, objHarness.DialogCount("Roll Paper Empty"))
+                              Assert.False(File.Exists(objHarness.DeviceFile("roll/002_roll.png")))
+                              objForm.Close()
+
+                              objHarness.SetDevice("RollPaper=0")
+                              objForm = OpenWindow()
+                              objHarness.Configure = Sub(objDialog)
+                                                         nStations = Harness.Find(Of ComboBox)(objDialog, "cmbPrintStation").Items.Count
+                                                         Harness.Click(objDialog, "btnCancel")
+                                                     End Sub
+                              Harness.Click(objForm, "btnConfig")
+                              objForm.Close()
+                          End Sub)
+            Assert.True(Harness.HasPrint(objHarness.DeviceFile("roll/001_roll.png")))
+            Assert.Equal(2, nStations)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintIsRefusedWithCoverOpenOrLowInk()
+        Using objHarness As New Harness
+            objHarness.AddDocument("sheet")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.SetDevice("Status=32")
+                              Harness.Click(objForm, "btnPrint")
+                              objHarness.SetDevice("InkStatus=1")
+                              Harness.Click(objForm, "btnPrint")
+                              objForm.Close()
+                          End Sub)
+            Assert.Equal({"Cover Open", "Replace ink cartridge"}, objHarness.Dialogs.ConvertAll(Function(strDialog) strDialog.Split("|"c)(0)).ToArray())
+            Assert.True(File.Exists(objHarness.DeviceFile("feeder/sheet.png")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeviceErrorDialogsRepeatUntilClearedThenScanningWorks()
+        Using objHarness As New Harness
+            objHarness.AddDocument("check", "t123456780t 1o")
+            ' The device is put right while the third dialog of each kind is open.
+            objHarness.Answer = Function(strCaption)
+                                    If objHarness.DialogCount(strCaption) = 3 Then
+                                        objHarness.SetDevice("Status=0")
+                                    End If
+                                    Return "OK"
+                                End Function
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              objHarness.SetDevice("Status=32")
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() objHarness.DialogCount("Cover Open") = 3 AndAlso objHarness.Dialogs.Count = 3))
+                              objHarness.SetDevice("Status=2097152")
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() objHarness.DialogCount("Paper Jam Error") = 3))
+                              Harness.Click(objForm, "btnScan")
+                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of TextBox)(objForm, "edtMicrText").Text = "t123456780t 1o"))
+                              objForm.Close()
+                          End Sub)
+            Assert.Equal(6, objHarness.Dialogs.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesTheWindow()
+        Using objHarness As New Harness
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnExit")
+                              Assert.True(objForm.IsDisposed)
+                          End Sub)
+            Assert.Empty(objHarness.Dialogs)
+        End Using
+    End Sub
+
+End Class

@@ -36,7 +36,7 @@ Namespace com.epson.bank.driver
         Private m_strPortName As String = Nothing
         Private m_nTransactionNumber As Integer = 0
         Private m_objDocuments As New Dictionary(Of Integer, Document)
-        Private m_objWorker As Thread = Nothing
+        Private m_bBusy As Boolean = False
         Private m_bCancel As Boolean = False
         Private m_eErrorState As ErrorCode = ErrorCode.SUCCESS
 
@@ -218,7 +218,7 @@ Namespace com.epson.bank.driver
         End Function
 
         Public Function SCNMICRCancelFunction() As ErrorCode
-            If m_objWorker Is Nothing OrElse Not m_objWorker.IsAlive Then
+            If Not m_bBusy Then
                 Return ErrorCode.ERR_WITHOUT_CB
             End If
             m_bCancel = True
@@ -232,7 +232,7 @@ Namespace com.epson.bank.driver
             If m_strDir Is Nothing Then
                 Return ErrorCode.ERR_HANDLE
             End If
-            If m_objWorker IsNot Nothing AndAlso m_objWorker.IsAlive Then
+            If m_bBusy Then
                 Return ErrorCode.ERR_EXEC_FUNCTION
             End If
             m_bCancel = False
@@ -333,13 +333,14 @@ Namespace com.epson.bank.driver
             If m_eErrorState <> ErrorCode.SUCCESS Then
                 Return m_eErrorState
             End If
-            If m_objWorker IsNot Nothing AndAlso m_objWorker.IsAlive Then
+            If m_bBusy Then
                 Return ErrorCode.ERR_EXEC_FUNCTION
             End If
+            m_bBusy = True
             m_bCancel = False
-            m_objWorker = New Thread(objWork)
-            m_objWorker.IsBackground = True
-            m_objWorker.Start()
+            Dim objWorker As New Thread(objWork)
+            objWorker.IsBackground = True
+            objWorker.Start()
             Return ErrorCode.SUCCESS
         End Function
 
@@ -347,17 +348,17 @@ Namespace com.epson.bank.driver
             Dim eResult As ErrorCode = ErrorCode.SUCCESS
             Dim objDocument As Document = FeedDocument(eResult)
             If objDocument Is Nothing Then
-                RaiseScanStatus(0, MainStatus.FUNCTION_ERROR, eResult)
+                EndOperation(0, MainStatus.FUNCTION_ERROR, eResult)
                 Return
             End If
             If m_bEndorse AndAlso m_eScanUnit = ScanUnit.MPAB Then
                 If Not PrintOnPaper(objDocument, True) AndAlso m_eUnreceiveCancel = MfCancel.CANCEL_ON Then
                     Eject(objDocument)
-                    RaiseScanStatus(objDocument.Number, MainStatus.FUNCTION_ERROR, ErrorCode.ERR_PRINT_DATA_UNRECEIVE)
+                    EndOperation(objDocument.Number, MainStatus.FUNCTION_ERROR, ErrorCode.ERR_PRINT_DATA_UNRECEIVE)
                     Return
                 End If
             End If
-            FinishScan(objDocument)
+            FinishScan(objDocument, True)
         End Sub
 
         Private Sub PrintWork()
@@ -365,16 +366,17 @@ Namespace com.epson.bank.driver
                 Dim eResult As ErrorCode = ErrorCode.SUCCESS
                 Dim objDocument As Document = FeedDocument(eResult)
                 If objDocument Is Nothing Then
-                    RaiseScanStatus(0, MainStatus.FUNCTION_ERROR, eResult)
+                    EndOperation(0, MainStatus.FUNCTION_ERROR, eResult)
                     Return
                 End If
                 PrintOnPaper(objDocument, False)
                 If m_eScanAfterPrint = ScanEnable.ENABLE Then
-                    FinishScan(objDocument)
+                    FinishScan(objDocument, nSheet = m_nPrintCount)
                 Else
                     Eject(objDocument)
                 End If
             Next
+            m_bBusy = False
         End Sub
 
         ''' <summary>
@@ -394,7 +396,12 @@ Namespace com.epson.bank.driver
             End If
 
             ' The folder is kept here, so that a close while waiting ends the wait at the cancel check.
-            Dim strFeeder As String = Path.Combine(m_strDir, "feeder")
+            Dim strDir As String = m_strDir
+            If strDir Is Nothing Then
+                eResult = ErrorCode.ERR_ABORT
+                Return Nothing
+            End If
+            Dim strFeeder As String = Path.Combine(strDir, "feeder")
             Dim dtEnd As DateTime = DateTime.Now.AddSeconds(ReadSetting("Timeout", 10))
             Do
                 If m_bCancel Then
@@ -491,7 +498,7 @@ Namespace com.epson.bank.driver
             End Using
         End Sub
 
-        Private Sub FinishScan(ByVal objDocument As Document)
+        Private Sub FinishScan(ByVal objDocument As Document, ByVal bLast As Boolean)
             Eject(objDocument)
             objDocument.RGBDepth = m_eRGBDepth
             objDocument.IRDepth = m_eIRDepth
@@ -504,13 +511,25 @@ Namespace com.epson.bank.driver
                 End If
             End If
             m_objDocuments(objDocument.Number) = objDocument
-            RaiseScanStatus(objDocument.Number, MainStatus.FUNCTION_DONE, eSubStatus)
+            If bLast Then
+                EndOperation(objDocument.Number, MainStatus.FUNCTION_DONE, eSubStatus)
+            Else
+                RaiseScanStatus(objDocument.Number, MainStatus.FUNCTION_DONE, eSubStatus)
+            End If
         End Sub
 
         Private Sub Eject(ByVal objDocument As Document)
             Dim strBase As String = Path.Combine(objDocument.Pocket, objDocument.Number.ToString("000") + "_" + objDocument.Name)
             objDocument.Front.Save(strBase + ".front.png", ImageFormat.Png)
             objDocument.Back.Save(strBase + ".back.png", ImageFormat.Png)
+        End Sub
+
+        ''' <summary>
+        ''' The operation is over before its last event, so that a new one can start from it.
+        ''' </summary>
+        Private Sub EndOperation(ByVal nTransactionNumber As Integer, ByVal eMainStatus As MainStatus, ByVal eSubStatus As ErrorCode)
+            m_bBusy = False
+            RaiseScanStatus(nTransactionNumber, eMainStatus, eSubStatus)
         End Sub
 
         Private Sub RaiseScanStatus(ByVal nTransactionNumber As Integer, ByVal eMainStatus As MainStatus, ByVal eSubStatus As ErrorCode)

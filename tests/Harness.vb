@@ -89,6 +89,25 @@ Public Class Harness
         Return False
     End Function
 
+    ''' <summary>
+    ''' Waits until that many dialogs of the caption have been answered and none is open any more,
+    ''' then a moment longer for what the program does after the last one.
+    ''' </summary>
+    Public Function WaitForDialogs(ByVal strCaption As String, ByVal nCount As Integer) As Boolean
+        Dim bDone As Boolean = WaitFor(Function() DialogCount(strCaption) = nCount AndAlso Not IsDialogOpen())
+        WaitFor(Function() False, 1)
+        Return bDone
+    End Function
+
+    Private Shared Function IsDialogOpen() As Boolean
+        For Each objForm As Form In Application.OpenForms
+            If objForm.GetType().Name.Contains("MessageBox") Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Public Function DialogCount(ByVal strCaption As String) As Integer
         SyncLock Dialogs
             Return Dialogs.FindAll(Function(strDialog) strDialog.StartsWith(strCaption & "|")).Count

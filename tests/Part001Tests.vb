@@ -75,37 +75,12 @@ Public Class Part001Tests
 
     <Fact>
     Public Sub ScanCardGivesImagesOnly()
-        Using objHarness As New Harness
-            objHarness.AddDocument("card")
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              objHarness.Configure = Sub(objDialog)
-                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioSMCard").PerformClick()
-                                                         Harness.Click(objDialog, "btnOK")
-                                                     End Sub
-                              Harness.Click(objForm, "btnConfig")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Back").Image IsNot Nothing))
-                              Assert.Equal("", Harness.Find(Of TextBox)(objForm, "edtMicrText").Text)
-                              objForm.Close()
-                          End Sub)
-            Assert.Empty(objHarness.Dialogs)
-        End Using
+        CommonJobs.ScanCardGivesImagesOnly(AddressOf OpenWindow)
     End Sub
 
     <Fact>
     Public Sub CancelStopsAWaitingScanAndIsRefusedWhenIdle()
-        Using objHarness As New Harness
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnScanCancel")
-                              Assert.StartsWith("ERR_WITHOUT_CB (-130)|The scanner is not in operation.", objHarness.Dialogs(0))
-                              Harness.Click(objForm, "btnScan")
-                              Harness.Click(objForm, "btnScanCancel")
-                              Assert.True(Harness.WaitFor(Function() objHarness.DialogCount("ERR_ABORT (-430)") = 1))
-                              objForm.Close()
-                          End Sub)
-        End Using
+        CommonJobs.CancelStopsAWaitingScanAndIsRefusedWhenIdle(AddressOf OpenWindow)
     End Sub
 
     <Fact>
@@ -206,41 +181,12 @@ Public Class Part001Tests
 
     <Fact>
     Public Sub DeviceErrorDialogsRepeatUntilClearedThenScanningWorks()
-        Using objHarness As New Harness
-            objHarness.AddDocument("check", "t123456780t 1o")
-            ' The device is put right while the second dialog of each kind is open.
-            objHarness.Answer = Function(strCaption)
-                                    If objHarness.DialogCount(strCaption) = 2 Then
-                                        objHarness.SetDevice("Status=0")
-                                    End If
-                                    Return "OK"
-                                End Function
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              objHarness.SetDevice("Status=32")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(objHarness.WaitForDialogs("Cover Open", 2))
-                              objHarness.SetDevice("Status=262144")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(objHarness.WaitForDialogs("Paper Jam Error", 2))
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of TextBox)(objForm, "edtMicrText").Text = "t123456780t 1o"))
-                              objForm.Close()
-                          End Sub)
-            Assert.Equal(4, objHarness.Dialogs.Count)
-        End Using
+        CommonJobs.DeviceErrorDialogsRepeatUntilClearedThenScanningWorks(AddressOf OpenWindow)
     End Sub
 
     <Fact>
     Public Sub ExitClosesTheWindow()
-        Using objHarness As New Harness
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnExit")
-                              Assert.True(objForm.IsDisposed)
-                          End Sub)
-            Assert.Empty(objHarness.Dialogs)
-        End Using
+        CommonJobs.ExitClosesTheWindow(AddressOf OpenWindow)
     End Sub
 
 End Class

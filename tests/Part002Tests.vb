@@ -112,39 +112,12 @@ Public Class Part002Tests
 
     <Fact>
     Public Sub ScanCardGivesImagesOnly()
-        Using objHarness As New Harness
-            objHarness.AddDocument("card", "t123456780t 1o")
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              objHarness.Configure = Sub(objDialog)
-                                                         Harness.Find(Of RadioButton)(objDialog, "btnRadioSMCard").PerformClick()
-                                                         Harness.Click(objDialog, "btnOK")
-                                                     End Sub
-                              Harness.Click(objForm, "btnConfig")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of PictureBox)(objForm, "stImage2Back").Image IsNot Nothing))
-                              Assert.Equal("", Harness.Find(Of TextBox)(objForm, "edtMicrText").Text)
-                              objForm.Close()
-                          End Sub)
-            Assert.True(File.Exists(objHarness.ResultFile("001_Image_Front.jpg")))
-            Assert.Empty(objHarness.Dialogs)
-        End Using
+        CommonJobs.ScanCardGivesImagesOnly(AddressOf OpenWindow)
     End Sub
 
     <Fact>
     Public Sub CancelStopsAWaitingScanAndIsRefusedWhenIdle()
-        Using objHarness As New Harness
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnScanCancel")
-                              Assert.Equal({"ERR_WITHOUT_CB (-130)|The scanner is not in operation." & vbCrLf & " Call it while the scanner is scanning."}, objHarness.Dialogs.ToArray())
-
-                              Harness.Click(objForm, "btnScan")
-                              Harness.Click(objForm, "btnScanCancel")
-                              Assert.True(Harness.WaitFor(Function() objHarness.DialogCount("ERR_ABORT (-430)") = 1))
-                              objForm.Close()
-                          End Sub)
-        End Using
+        CommonJobs.CancelStopsAWaitingScanAndIsRefusedWhenIdle(AddressOf OpenWindow)
     End Sub
 
     <Fact>
@@ -257,41 +230,12 @@ Public Class Part002Tests
 
     <Fact>
     Public Sub DeviceErrorDialogsRepeatUntilClearedThenScanningWorks()
-        Using objHarness As New Harness
-            objHarness.AddDocument("check", "t123456780t 1o")
-            ' The device is put right while the third dialog of each kind is open.
-            objHarness.Answer = Function(strCaption)
-                                    If objHarness.DialogCount(strCaption) = 3 Then
-                                        objHarness.SetDevice("Status=0")
-                                    End If
-                                    Return "OK"
-                                End Function
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              objHarness.SetDevice("Status=32")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(objHarness.WaitForDialogs("Cover Open", 3))
-                              objHarness.SetDevice("Status=2097152")
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(objHarness.WaitForDialogs("Paper Jam Error", 3))
-                              Harness.Click(objForm, "btnScan")
-                              Assert.True(Harness.WaitFor(Function() Harness.Find(Of TextBox)(objForm, "edtMicrText").Text = "t123456780t 1o"))
-                              objForm.Close()
-                          End Sub)
-            Assert.Equal(6, objHarness.Dialogs.Count)
-        End Using
+        CommonJobs.DeviceErrorDialogsRepeatUntilClearedThenScanningWorks(AddressOf OpenWindow)
     End Sub
 
     <Fact>
     Public Sub ExitClosesTheWindow()
-        Using objHarness As New Harness
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnExit")
-                              Assert.True(objForm.IsDisposed)
-                          End Sub)
-            Assert.Empty(objHarness.Dialogs)
-        End Using
+        CommonJobs.ExitClosesTheWindow(AddressOf OpenWindow)
     End Sub
 
 End Class

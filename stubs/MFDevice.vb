@@ -1,7 +1,6 @@
 ' Stand-in for the scanner's driver library (com.epson.bank.driver): the scanner with its printer.
 ' The device is the folder that MFDEVICE_DIR names: paper waits in feeder/, leaves into pocket/ with
 ' what was printed on it, roll-paper prints go to roll/, and device.ini holds its status.
-Imports System.Collections.Generic
 Imports System.Drawing.Imaging
 Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions

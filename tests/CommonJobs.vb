@@ -73,4 +73,20 @@ Public Class CommonJobs
         End Using
     End Sub
 
+    Public Shared Sub MicrCleaningFeedsASheetOrReportsTheTimeout(ByVal OpenWindow As Func(Of Form))
+        Using objHarness As New Harness
+            objHarness.AddDocument("cleaning")
+            objHarness.SetDevice("Timeout=1")
+            Harness.RunUi(Sub()
+                              Dim objForm As Form = OpenWindow()
+                              Harness.Click(objForm, "btnMicrCleaning")
+                              Assert.True(File.Exists(objHarness.DeviceFile("pocket/001_cleaning.front.png")))
+                              Assert.Empty(objHarness.Dialogs)
+                              Harness.Click(objForm, "btnMicrCleaning")
+                              Assert.Equal(1, objHarness.DialogCount("ERR_PAPERINSERT_TIMEOUT (-300)"))
+                              objForm.Close()
+                          End Sub)
+        End Using
+    End Sub
+
 End Class

@@ -166,17 +166,8 @@ Public Class Part001Tests
     End Sub
 
     <Fact>
-    Public Sub MicrCleaningFeedsASheet()
-        Using objHarness As New Harness
-            objHarness.AddDocument("cleaning")
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnMicrCleaning")
-                              objForm.Close()
-                          End Sub)
-            Assert.True(File.Exists(objHarness.DeviceFile("pocket/001_cleaning.front.png")))
-            Assert.Empty(objHarness.Dialogs)
-        End Using
+    Public Sub MicrCleaningFeedsASheetOrReportsTheTimeout()
+        CommonJobs.MicrCleaningFeedsASheetOrReportsTheTimeout(AddressOf OpenWindow)
     End Sub
 
     <Fact>

@@ -122,19 +122,7 @@ Public Class Part002Tests
 
     <Fact>
     Public Sub MicrCleaningFeedsASheetOrReportsTheTimeout()
-        Using objHarness As New Harness
-            objHarness.AddDocument("cleaning")
-            objHarness.SetDevice("Timeout=1")
-            Harness.RunUi(Sub()
-                              Dim objForm As Form = OpenWindow()
-                              Harness.Click(objForm, "btnMicrCleaning")
-                              Assert.True(File.Exists(objHarness.DeviceFile("pocket/001_cleaning.front.png")))
-                              Assert.Empty(objHarness.Dialogs)
-                              Harness.Click(objForm, "btnMicrCleaning")
-                              Assert.Equal(1, objHarness.DialogCount("ERR_PAPERINSERT_TIMEOUT (-300)"))
-                              objForm.Close()
-                          End Sub)
-        End Using
+        CommonJobs.MicrCleaningFeedsASheetOrReportsTheTimeout(AddressOf OpenWindow)
     End Sub
 
     <Fact>

@@ -471,6 +471,7 @@ Public Class TMS9000SampleForm
             'Update Display
             Call UpdateControls()
         End If
+        Call cfgDlg.Dispose()
 
     End Sub
 
@@ -1735,36 +1736,42 @@ Public Class TMS9000SampleForm
         If (Not stImage2Front.Image Is Nothing) Then
             stImage2Front.Image.Dispose()
             stImage2Front.Image = Nothing
+            m_biImage2Front.Dispose()
             m_biImage2Front = Nothing
         End If
 
         If (Not stImage2Back.Image Is Nothing) Then
             stImage2Back.Image.Dispose()
             stImage2Back.Image = Nothing
+            m_biImage2Back.Dispose()
             m_biImage2Back = Nothing
         End If
 
         If (Not stImage4RGBFront.Image Is Nothing) Then
             stImage4RGBFront.Image.Dispose()
             stImage4RGBFront.Image = Nothing
+            m_biImage4RGBFront.Dispose()
             m_biImage4RGBFront = Nothing
         End If
 
         If (Not stImage4RGBBack.Image Is Nothing) Then
             stImage4RGBBack.Image.Dispose()
             stImage4RGBBack.Image = Nothing
+            m_biImage4RGBBack.Dispose()
             m_biImage4RGBBack = Nothing
         End If
 
         If (Not stImage4IRBack.Image Is Nothing) Then
             stImage4IRBack.Image.Dispose()
             stImage4IRBack.Image = Nothing
+            m_biImage4IrBack.Dispose()
             m_biImage4IrBack = Nothing
         End If
 
         If (Not stImage4IRFront.Image Is Nothing) Then
             stImage4IRFront.Image.Dispose()
             stImage4IRFront.Image = Nothing
+            m_biImage4IrFront.Dispose()
             m_biImage4IrFront = Nothing
         End If
 

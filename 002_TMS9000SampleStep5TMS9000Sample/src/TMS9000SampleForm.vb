@@ -332,6 +332,7 @@ Public Partial Class TMS9000SampleForm
             ' channel.
             Call UpdateControls()
         End If
+        Call dlgConfigure.Dispose()
     End Sub
     Private Sub btnMicrCleaning_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMicrCleaning.Click
         ' Check the Instance is out of memory 
@@ -1637,6 +1638,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage2Front.Image IsNot Nothing) Then
             stImage2Front.Image.Dispose()
             stImage2Front.Image = Nothing
+            m_biImage2Front.Dispose()
             m_biImage2Front = Nothing
         End If
 
@@ -1644,6 +1646,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage2Back.Image IsNot Nothing) Then
             stImage2Back.Image.Dispose()
             stImage2Back.Image = Nothing
+            m_biImage2Back.Dispose()
             m_biImage2Back = Nothing
         End If
 
@@ -1651,6 +1654,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage4RGBFront.Image IsNot Nothing) Then
             stImage4RGBFront.Image.Dispose()
             stImage4RGBFront.Image = Nothing
+            m_biImage4RGBFront.Dispose()
             m_biImage4RGBFront = Nothing
         End If
 
@@ -1658,6 +1662,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage4RGBBack.Image IsNot Nothing) Then
             stImage4RGBBack.Image.Dispose()
             stImage4RGBBack.Image = Nothing
+            m_biImage4RGBBack.Dispose()
             m_biImage4RGBBack = Nothing
         End If
 
@@ -1665,6 +1670,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage4IRBack.Image IsNot Nothing) Then
             stImage4IRBack.Image.Dispose()
             stImage4IRBack.Image = Nothing
+            m_biImage4IrBack.Dispose()
             m_biImage4IrBack = Nothing
         End If
 
@@ -1672,6 +1678,7 @@ Public Partial Class TMS9000SampleForm
         If (stImage4IRFront.Image IsNot Nothing) Then
             stImage4IRFront.Image.Dispose()
             stImage4IRFront.Image = Nothing
+            m_biImage4IrFront.Dispose()
             m_biImage4IrFront = Nothing
         End If
     End Sub

@@ -115,9 +115,9 @@ Friend Class CApp
             m_objOption.Init(m_objProperty)
             m_objPrint.Init(m_objProperty)
         Catch ex As Exception
-            ' Any exception becomes the fixed code -9999 and is not rethrown. The open flag may
+            ' Any exception becomes ERR_FAIL_LOAD_MODULE and is not rethrown. The open flag may
             ' already be True here.
-            Return CType(-9999, ErrorCode)
+            Return ErrorCode.ERR_FAIL_LOAD_MODULE
         End Try
 
         Return eResult
@@ -466,8 +466,7 @@ Friend Class CApp
 
     Public Function PrintCashierscheck() As ErrorCode
         Dim eResult As ErrorCode = ErrorCode.Success
-        ' The default compared at the check below, kept if no setting is read.
-        Dim eScanAfterPrint As ScanEnable = CType(0, ScanEnable)
+        Dim eScanAfterPrint As ScanEnable = ScanEnable.ENABLE
         m_byExecType = EXEC_PRINT_CAHSHERSCHECK
 
         '// For check print
@@ -481,9 +480,8 @@ Friend Class CApp
             Return eResult
         End If
         eScanAfterPrint = m_objProperty.GetAfterScanning()
-        ' The extra scan setting is applied only when the after-scanning setting equals that same
-        ' value.
-        If eScanAfterPrint = CType(0, ScanEnable) Then
+        ' The extra scan setting is applied only when scanning after printing is enabled.
+        If eScanAfterPrint = ScanEnable.ENABLE Then
             '// For scanning after printing a check
             eResult = m_objPrint.SetCashierscheckScanSetting()
             If eResult <> ErrorCode.Success Then

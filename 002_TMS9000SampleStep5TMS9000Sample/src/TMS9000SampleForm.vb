@@ -1171,7 +1171,7 @@ Public Partial Class TMS9000SampleForm
             Case 0
                 ' This value must match the one tested in ConvertScanParamToConfigData, so the
                 ' setting survives a round trip.
-                Call objScanParam.SetRGBColorDepth(CType(24, ColorDepth))   'Color(24bit)
+                Call objScanParam.SetRGBColorDepth(ColorDepth.SCN_COLOR_DEPTH_24)   'Color(24bit)
             Case 1
                 Call objScanParam.SetRGBColorDepth(ColorDepth.COLOR_256GRAY)
             Case 2
@@ -1304,11 +1304,11 @@ Public Partial Class TMS9000SampleForm
             ' ConvertConfigDataToScanParam therefore normalises the channel. Index 0 becomes GRAY
             ' or GRAY_CALIBRATION, and index 2 becomes GRAY_IR or GRAY_CALIBRATION_IR, chosen by
             ' the RGB depth index. Values not listed leave the field unchanged.
-            Case ImageTypeOption.GRAY, CType(2, ImageTypeOption), CType(3, ImageTypeOption), CType(4, ImageTypeOption), ImageTypeOption.GRAY_CALIBRATION
+            Case ImageTypeOption.GRAY, ImageTypeOption.SCN_IMF_HSSHF, ImageTypeOption.SCN_IMF_HSBHR, ImageTypeOption.SCN_IMF_HSSHR, ImageTypeOption.GRAY_CALIBRATION
                 objConfigData.nRadio_ImageChannel = 0
             Case ImageTypeOption.IR
                 objConfigData.nRadio_ImageChannel = 1
-            Case ImageTypeOption.GRAY_IR, ImageTypeOption.GRAY_CALIBRATION_IR, CType(11, ImageTypeOption), CType(12, ImageTypeOption), CType(13, ImageTypeOption)
+            Case ImageTypeOption.GRAY_IR, ImageTypeOption.GRAY_CALIBRATION_IR, ImageTypeOption.SCN_IMF_HSBHF, ImageTypeOption.SCN_IMF_HSIRHSSHF, ImageTypeOption.SCN_IMF_HSIRHSSHR
                 objConfigData.nRadio_ImageChannel = 2
             Case Else
                 Exit Select
@@ -1316,7 +1316,7 @@ Public Partial Class TMS9000SampleForm
 
         ' Get RGB Color Depth
         Select Case (objScanParam.GetRGBColorDepth())
-            Case CType(24, ColorDepth)      'Color(24bit)
+            Case ColorDepth.SCN_COLOR_DEPTH_24      'Color(24bit)
                 objConfigData.nRadio_RGBColorDepth = 0
             Case ColorDepth.COLOR_256GRAY   '256gray(8bit)
                 objConfigData.nRadio_RGBColorDepth = 1
@@ -1415,9 +1415,9 @@ Public Partial Class TMS9000SampleForm
         ' Set Paramters for Getting Image Data
         imgResult.SetFace(eFace)
         imgResult.SetGradation(eImage)
-        ' The display format 3 differs from the save formats chosen in SaveImageData. Each call
+        ' The display format BMP differs from the save formats chosen in SaveImageData. Each call
         ' builds its own CImageResult.
-        imgResult.SetFormat(CType(3, Format))
+        imgResult.SetFormat(Format.FILE_FORMAT_BMP)
 
         Dim tmpError As ErrorCode = ErrorCode.SUCCESS
         ' Get Image Data
@@ -1509,18 +1509,18 @@ Public Partial Class TMS9000SampleForm
         End If
 
         Dim imgResult As New CImageResult
-        ' The default save format is 6. Format 1 is chosen only for the binary depths: RGB depth
-        ' index 2 or IR depth index 1. CallbackSaveImageData names format 1 files .tif and all
+        ' The default save format is JPEG. TIFF is chosen only for the binary depths: RGB depth
+        ' index 2 or IR depth index 1. CallbackSaveImageData names TIFF files .tif and all
         ' others .jpg, so the two places must change together.
-        Dim eFormat As Format = CType(6, Format)
+        Dim eFormat As Format = Format.FILE_FORMAT_JPEG
 
         If (eImage = ImageType.GRAY) Then
             If (m_objConfigData.nRadio_RGBColorDepth = 2) Then
-                eFormat = CType(1, Format)
+                eFormat = Format.FILE_FORMAT_TIFF
             End If
         ElseIf (eImage = ImageType.IR) Then
             If (m_objConfigData.nRadio_IRColorDepth = 1) Then
-                eFormat = CType(1, Format)
+                eFormat = Format.FILE_FORMAT_TIFF
             End If
         End If
 
@@ -1558,9 +1558,9 @@ Public Partial Class TMS9000SampleForm
 
         ' Set File Extend
         Dim strExtend As String
-        ' The extension follows the format chosen in SaveImageData: format 1 becomes tif, anything
+        ' The extension follows the format chosen in SaveImageData: TIFF becomes tif, anything
         ' else becomes jpg.
-        If (objImageResult.GetFormat() = CType(1, Format)) Then
+        If (objImageResult.GetFormat() = Format.FILE_FORMAT_TIFF) Then
             strExtend = "tif"
         Else
             strExtend = "jpg"

@@ -80,8 +80,8 @@ Public Class TMS9000SampleForm
         Select Case (errResult)
             Case com.epson.bank.driver.ErrorCode.ERR_COVER_OPEN
 
-                ' The dialog is shown again after each OK for as long as bit 32 of the status read
-                ' back is still set. CancelError is called only after that bit clears.
+                ' The dialog is shown again after each OK for as long as the Cover_Open bit of the
+                ' status read back is still set. CancelError is called only after that bit clears.
                 Do
                     ' Error Message
                     System.Windows.Forms.MessageBox.Show("Cover is open." + ChrW(13) + ChrW(10) + "Close the cover and then click OK.", "Cover Open", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
@@ -89,7 +89,7 @@ Public Class TMS9000SampleForm
                     'Retrieve the status of the device.
                     m_objDriverControl.GetDeviceStatus(objASB)
 
-                Loop While ((objASB And 32) = 32)
+                Loop While ((objASB And com.epson.bank.driver.ASB.Cover_Open) = com.epson.bank.driver.ASB.Cover_Open)
 
                 ' The driver error is cleared only after the status check passes, so the next scan
                 ' does not start while the driver is still in the error state.
@@ -97,17 +97,16 @@ Public Class TMS9000SampleForm
 
             Case com.epson.bank.driver.ErrorCode.ERR_PAPER_JAM
                 If m_objConfigData.nRadio_ScanningMedia = 0 Then
-                    ' The prompt repeats while any of the three jam bits (262144, 1073741824 and
-                    ' 2097152) is still set.
+                    ' The prompt repeats while any of the three Unit4 jam bits is still set.
                     Do
                         'Error Message to inform the user to remove jammed paper.
                         System.Windows.Forms.MessageBox.Show("Paper jam occurred." + ChrW(13) + ChrW(10) + "Remove jammed paper and then click OK.", "Paper Jam Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                         'Retrieve the status of the device.
                         Call m_objDriverControl.GetDeviceStatus(objASB)
 
-                    Loop While ((objASB And 262144) = 262144 Or _
-                    (objASB And 1073741824) = 1073741824 Or _
-                    (objASB And 2097152) = 2097152)
+                    Loop While ((objASB And com.epson.bank.driver.ASB.Unit4_Shutter_Jam) = com.epson.bank.driver.ASB.Unit4_Shutter_Jam Or _
+                    (objASB And com.epson.bank.driver.ASB.Unit4_KEP_Jam) = com.epson.bank.driver.ASB.Unit4_KEP_Jam Or _
+                    (objASB And com.epson.bank.driver.ASB.Unit4_Eject_Jam) = com.epson.bank.driver.ASB.Unit4_Eject_Jam)
 
                     Call m_objDriverControl.CancelError()
                 Else
@@ -211,9 +210,9 @@ Public Class TMS9000SampleForm
 
         Dim szMicrDetail As String = Nothing
 
-        ' Only a zero code shows the MICR string. Any other code replaces the text with the code
+        ' Only SUCCESS shows the MICR string. Any other code replaces the text with the code
         ' name.
-        If (errResult = 0) Then
+        If (errResult = com.epson.bank.driver.ErrorCode.SUCCESS) Then
 
             'Display the MICR string.
             edtMicrText.Text = cMicrResult.GetMicrStr()
@@ -416,7 +415,7 @@ Public Class TMS9000SampleForm
 		Dim errResult As com.epson.bank.driver.ErrorCode
 
 		errResult = m_objDriverControl.CancelScan
-		If (errResult <> 0) Then
+		If (errResult <> com.epson.bank.driver.ErrorCode.SUCCESS) Then
 			'
 			' Error Message is displayed because this button is clicked
 			' without calling scan function or a frame has already scanned.
@@ -484,7 +483,7 @@ Public Class TMS9000SampleForm
 
         errResult = m_objDriverControl.CleaningMicr
 
-        If (errResult <> 0) Then
+        If (errResult <> com.epson.bank.driver.ErrorCode.SUCCESS) Then
             ' Show the error code.
             ShowErrorMessage(errResult)
 
@@ -495,7 +494,7 @@ Public Class TMS9000SampleForm
     End Sub
 
     Private Function InitializeDriver() As Boolean
-        Dim errorCode As com.epson.bank.driver.ErrorCode = 0
+        Dim errorCode As com.epson.bank.driver.ErrorCode = com.epson.bank.driver.ErrorCode.SUCCESS
         Dim dialogResult As System.Windows.Forms.DialogResult = Nothing
         Dim errorMessageDetail As String = Nothing
 
@@ -508,7 +507,7 @@ Public Class TMS9000SampleForm
 
         ' The loop keeps calling InitDevice for as long as the user clicks OK. Cancel returns
         ' False, and Load then closes the form.
-        While (errorCode <> 0)
+        While (errorCode <> com.epson.bank.driver.ErrorCode.SUCCESS)
             ' Error Message
             If errorCode = com.epson.bank.driver.ErrorCode.ERR_UNKNOWN Then
                 ' ERR_UNKNOWN from InitDevice is reported as a module load failure, not as a
@@ -596,7 +595,7 @@ Public Class TMS9000SampleForm
     ''' in that case.
     ''' </summary>
     Private Function TerminateDriver() As com.epson.bank.driver.ErrorCode
-        Dim errResult As com.epson.bank.driver.ErrorCode = 0
+        Dim errResult As com.epson.bank.driver.ErrorCode = com.epson.bank.driver.ErrorCode.SUCCESS
 
         If m_objDriverControl Is Nothing Then
             Return com.epson.bank.driver.ErrorCode.ERR_NO_MEMORY
@@ -604,7 +603,7 @@ Public Class TMS9000SampleForm
 
         'Terminate devide
         errResult = m_objDriverControl.ExitDevice()
-        If (errResult <> 0) Then
+        If (errResult <> com.epson.bank.driver.ErrorCode.SUCCESS) Then
             Return errResult
         End If
 
@@ -1501,7 +1500,7 @@ Public Class TMS9000SampleForm
         objImageResult.SetGradation(eImage)
         objImageResult.SetFormat(com.epson.bank.driver.Format.FILE_FORMAT_BMP)
 
-        Dim errResult As com.epson.bank.driver.ErrorCode = 0
+        Dim errResult As com.epson.bank.driver.ErrorCode = com.epson.bank.driver.ErrorCode.SUCCESS
 
         ' Call API to get image data.
         errResult = m_objDriverControl.GetScanImage(objImageResult)
@@ -1528,7 +1527,7 @@ Public Class TMS9000SampleForm
         Dim biBitmapImage As Bitmap = Nothing
 
         ' Showing error message
-        If errResult <> 0 Then
+        If errResult <> com.epson.bank.driver.ErrorCode.SUCCESS Then
             ' Show the error code.
             ShowErrorMessage(errResult)
             ' On error nothing is stored and no refresh happens, so the panes keep whatever
@@ -1621,7 +1620,7 @@ Public Class TMS9000SampleForm
         objImageResult.SetGradation(eImage)
         objImageResult.SetFormat(ImageFormat)
 
-        Dim errResult As com.epson.bank.driver.ErrorCode = 0
+        Dim errResult As com.epson.bank.driver.ErrorCode = com.epson.bank.driver.ErrorCode.SUCCESS
 
         ' Call API to get image data.
         errResult = m_objDriverControl.GetScanImage(objImageResult)
@@ -1644,7 +1643,7 @@ Public Class TMS9000SampleForm
         Dim nTransactionNumber As Integer = Nothing
 
         ' Showing error message
-        If errResult <> 0 Then
+        If errResult <> com.epson.bank.driver.ErrorCode.SUCCESS Then
             ' Display the error code.
             ShowErrorMessage(errResult)
             Exit Sub
@@ -1835,7 +1834,7 @@ Public Class TMS9000SampleForm
         ' Read before the error check. On error no file is written and only the dialog is shown.
         Dim nTranNo As Integer = cMicrResult.GetTransactionNumber()
 
-        If (errResult <> 0) Then
+        If (errResult <> com.epson.bank.driver.ErrorCode.SUCCESS) Then
             ShowErrorMessage(errResult)
             Exit Sub
         End If

@@ -199,16 +199,12 @@ Public Class TMS9000SampleForm
         '' Display the processing result on the text box.
 
         '' Invokes if this function is called on the thread not to operate this function.
-        Dim bIsMainThread As Boolean = Me.InvokeRequired
-        ' InvokeRequired is True when this runs off the UI thread, whatever the variable name
-        ' suggests. The call is then queued to the UI thread through the stored delegate and
+        ' Off the UI thread, the call is queued to the UI thread through the stored delegate and
         ' returns at once, before the text box is updated.
-        If (bIsMainThread) Then
+        If (Me.InvokeRequired) Then
             Me.BeginInvoke(Me.CallbackFuncDisplayMicrText, errResult, cMicrResult)
             Exit Sub
         End If
-
-        Dim szMicrDetail As String = Nothing
 
         ' Only SUCCESS shows the MICR string. Any other code replaces the text with the code
         ' name.
@@ -219,8 +215,7 @@ Public Class TMS9000SampleForm
 
         Else
             ' Display the error code.
-            szMicrDetail = GetErrorString(errResult)
-            edtMicrText.Text = szMicrDetail
+            edtMicrText.Text = GetErrorString(errResult)
         End If
 
     End Sub
@@ -1515,10 +1510,9 @@ Public Class TMS9000SampleForm
     ''' disposed below.
     ''' </summary>
     Private Sub CallbackDisplayImageData(ByVal errResult As com.epson.bank.driver.ErrorCode, ByVal cImageResult As CImageResult, ByVal bFourSheetScan As Boolean)
-        Dim bIsMainThread As Boolean = Me.InvokeRequired
-        ' True means the call came from a thread other than the UI thread. It is re-posted with
-        ' BeginInvoke, so the caller does not wait for the display or for any error dialog.
-        If (bIsMainThread) Then
+        ' A call from a thread other than the UI thread is re-posted with BeginInvoke, so the
+        ' caller does not wait for the display or for any error dialog.
+        If (Me.InvokeRequired) Then
             Me.BeginInvoke(Me.CallbackFuncDisplayImageData, errResult, cImageResult, bFourSheetScan)
             Exit Sub
         End If
@@ -1630,16 +1624,13 @@ Public Class TMS9000SampleForm
     End Sub
 
     Private Sub CallbackSaveImageData(ByVal errResult As com.epson.bank.driver.ErrorCode, ByVal objImageResult As CImageResult)
-        Dim bIsMainThread As Boolean = Me.InvokeRequired
         ' The save is re-posted to the UI thread and runs later. Here, off the UI thread,
         ' GetScanImage has already filled objImageResult, and that object is handed over as it is.
-        If (bIsMainThread) Then
+        If (Me.InvokeRequired) Then
             Me.BeginInvoke(Me.CallbackFuncSaveImageData, errResult, objImageResult)
             Exit Sub
         End If
 
-        Dim srStream As Stream = Nothing
-        Dim nSize As Integer = Nothing
         Dim nTransactionNumber As Integer = Nothing
 
         ' Showing error message
@@ -1651,8 +1642,6 @@ Public Class TMS9000SampleForm
         Else
             ' Create the file name and save image data.
 
-            srStream = objImageResult.GetImageData()
-            nSize = objImageResult.GetImageSize()
             nTransactionNumber = objImageResult.GetTransactionNumber()
 
             Dim szFileExt As String
@@ -1823,10 +1812,9 @@ Public Class TMS9000SampleForm
         '' Display the processing result to the file.
 
         '' Invokes if this function is called on the thread not to operate this function.
-        Dim bIsMainThread As Boolean = Me.InvokeRequired
         ' The MICR file is written later on the UI thread when called from another thread. The
         ' CMicrResult object is passed along, not copied.
-        If (bIsMainThread) Then
+        If (Me.InvokeRequired) Then
             Me.BeginInvoke(Me.CallbackFuncSaveMicrText, errResult, cMicrResult)
             Exit Sub
         End If
@@ -1889,8 +1877,8 @@ Public Class TMS9000SampleForm
             swMicrFile.WriteLine("MicrSerialNumber  = " + CStr(IIf(cMicrResult.GetSerialNumber() Is Nothing, "", cMicrResult.GetSerialNumber())))
             swMicrFile.WriteLine("MicrEPC           = " + CStr(IIf(cMicrResult.GetEPC() Is Nothing, "", cMicrResult.GetEPC())))
             swMicrFile.WriteLine("MicrTransitNumber = " + CStr(IIf(cMicrResult.GetTransitNumber() Is Nothing, "", cMicrResult.GetTransitNumber())))
-            swMicrFile.WriteLine("MicrCheckType     = " + CStr(cMicrResult.GetCheckType().ToString))
-            swMicrFile.WriteLine("MicrCountryCode     = " + CStr(cMicrResult.GetCountryCode().ToString))
+            swMicrFile.WriteLine("MicrCheckType     = " + cMicrResult.GetCheckType().ToString)
+            swMicrFile.WriteLine("MicrCountryCode     = " + cMicrResult.GetCountryCode().ToString)
             swMicrFile.WriteLine("MicrOnUSField = " + CStr(IIf(cMicrResult.GetOnUSField() Is Nothing, "", cMicrResult.GetOnUSField())))
             swMicrFile.WriteLine("MicrAuxiliatyOnUSField = " + CStr(IIf(cMicrResult.GetAuxiliatyOnUSField() Is Nothing, "", cMicrResult.GetAuxiliatyOnUSField())))
         Catch

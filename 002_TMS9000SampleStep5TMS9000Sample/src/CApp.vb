@@ -440,28 +440,17 @@ Friend Class CApp
     ''' operation.
     ''' </summary>
     Public Function PrintRollpaper() As ErrorCode
-        Dim eResult As ErrorCode = ErrorCode.Success
-
-        eResult = m_objPrint.PrintRollpaper()
-
-        Return eResult
+        Return m_objPrint.PrintRollpaper()
     End Function
 
     Public Function PrintReceipt() As ErrorCode
-        Dim eResult As ErrorCode = ErrorCode.Success
         m_byExecType = EXEC_PRINT_RECEIPT
 
-        eResult = m_objPrint.PrintReceipt()
-
-        Return eResult
+        Return m_objPrint.PrintReceipt()
     End Function
 
     Public Function PrintReceiptFunction(ByVal nTransactionNumber As Integer) As ErrorCode
-        Dim eResult As ErrorCode = ErrorCode.Success
-
-        eResult = m_objPrint.PrintReceiptFunction(nTransactionNumber)
-
-        Return eResult
+        Return m_objPrint.PrintReceiptFunction(nTransactionNumber)
     End Function
 
     Public Function PrintCashierscheck() As ErrorCode
@@ -500,11 +489,7 @@ Friend Class CApp
     End Function
 
     Public Function PrintCashierscheckFunction() As ErrorCode
-        Dim eResult As ErrorCode = ErrorCode.Success
-
-        eResult = m_objPrint.PrintCashierscheckFunction()
-
-        Return eResult
+        Return m_objPrint.PrintCashierscheckFunction()
     End Function
 
     Public Function IsRollPaperSupported() As Boolean

@@ -176,15 +176,12 @@ Public Partial Class TMS9000SampleForm
         End If
         '*****
 
-        Dim tmpMicrText As String = Nothing
-
         ' Success shows the raw MICR string and failure shows the error name, so the box always
         ' reflects the last read.
         If (errResult = ErrorCode.SUCCESS) Then
             edtMicrText.Text = cMicrResult.GetMicrStr
         Else
-            tmpMicrText = GetErrorString(errResult)
-            edtMicrText.Text = tmpMicrText
+            edtMicrText.Text = GetErrorString(errResult)
         End If
     End Sub
     Private Sub CallbackProcCashierscheck()
@@ -1552,8 +1549,6 @@ Public Partial Class TMS9000SampleForm
             Return
         End If
 
-        Dim dataStream As System.IO.Stream = objImageResult.GetImageData()
-        Dim imageSize As Integer = objImageResult.GetImageSize()
         Dim transNum As Integer = objImageResult.GetTransactionNumber()
 
         ' Set File Extend
@@ -1774,26 +1769,26 @@ Public Partial Class TMS9000SampleForm
             sWriter.WriteLine("Detail = " + cMicrResult.GetDetail().ToString())
             sWriter.WriteLine("MicrResult = " + Me.GetErrorString(cMicrResult.GetResult()))
 
-            ' Not applies to the whole Is test. A field that comes back as Nothing is written as
-            ' an empty value, so every key line is still present.
-            sWriter.WriteLine("MicrString = " + If((Not (cMicrResult.GetMicrStr()) Is Nothing), cMicrResult.GetMicrStr(), ""))
-            sWriter.WriteLine("MicrAccountNumber = " + If((Not (cMicrResult.GetAccountNumber()) Is Nothing), cMicrResult.GetAccountNumber(), ""))
+            ' A field that comes back as Nothing is written as an empty value, so every key line is
+            ' still present.
+            sWriter.WriteLine("MicrString = " + If(cMicrResult.GetMicrStr() IsNot Nothing, cMicrResult.GetMicrStr(), ""))
+            sWriter.WriteLine("MicrAccountNumber = " + If(cMicrResult.GetAccountNumber() IsNot Nothing, cMicrResult.GetAccountNumber(), ""))
 
-            sWriter.WriteLine("MicrAmount        = " + If((Not (cMicrResult.GetAmount()) Is Nothing), cMicrResult.GetAmount(), ""))
+            sWriter.WriteLine("MicrAmount        = " + If(cMicrResult.GetAmount() IsNot Nothing, cMicrResult.GetAmount(), ""))
 
-            sWriter.WriteLine("MicrBankNumber    = " + If((Not (cMicrResult.GetBankNumber()) Is Nothing), cMicrResult.GetBankNumber(), ""))
+            sWriter.WriteLine("MicrBankNumber    = " + If(cMicrResult.GetBankNumber() IsNot Nothing, cMicrResult.GetBankNumber(), ""))
 
-            sWriter.WriteLine("MicrSerialNumber  = " + If((Not (cMicrResult.GetSerialNumber()) Is Nothing), cMicrResult.GetSerialNumber(), ""))
-            sWriter.WriteLine("MicrEPC           = " + If((Not (cMicrResult.GetEPC()) Is Nothing), cMicrResult.GetEPC(), ""))
+            sWriter.WriteLine("MicrSerialNumber  = " + If(cMicrResult.GetSerialNumber() IsNot Nothing, cMicrResult.GetSerialNumber(), ""))
+            sWriter.WriteLine("MicrEPC           = " + If(cMicrResult.GetEPC() IsNot Nothing, cMicrResult.GetEPC(), ""))
 
-            sWriter.WriteLine("MicrTransitNumber = " + If((Not (cMicrResult.GetTransitNumber()) Is Nothing), cMicrResult.GetTransitNumber(), ""))
+            sWriter.WriteLine("MicrTransitNumber = " + If(cMicrResult.GetTransitNumber() IsNot Nothing, cMicrResult.GetTransitNumber(), ""))
 
             sWriter.WriteLine("MicrCheckType     = " + cMicrResult.GetCheckType().ToString())
             sWriter.WriteLine("MicrCountryCode     = " + cMicrResult.GetCountryCode().ToString())
 
-            sWriter.WriteLine("MicrOnUSField = " + If((Not (cMicrResult.GetOnUSField()) Is Nothing), cMicrResult.GetOnUSField(), ""))
+            sWriter.WriteLine("MicrOnUSField = " + If(cMicrResult.GetOnUSField() IsNot Nothing, cMicrResult.GetOnUSField(), ""))
 
-            sWriter.WriteLine("MicrAuxiliatyOnUSField = " + If((Not (cMicrResult.GetAuxiliatyOnUSField()) Is Nothing), cMicrResult.GetAuxiliatyOnUSField(), ""))
+            sWriter.WriteLine("MicrAuxiliatyOnUSField = " + If(cMicrResult.GetAuxiliatyOnUSField() IsNot Nothing, cMicrResult.GetAuxiliatyOnUSField(), ""))
         Catch
             ' Error Message Processing
             MessageBox.Show("Cannot create a file.", _
@@ -1833,7 +1828,7 @@ Public Partial Class TMS9000SampleForm
     ''' <summary>
     ''' Set to 0 by Scan and to 2 by Print. It is read by CallbackProcImage and UpdateImageData.
     ''' </summary>
-    Private m_byExecType As Byte = CByte(0) ' 0x00:Scan , 0x02:Cashierscheck
+    Private m_byExecType As Byte = 0 ' 0x00:Scan , 0x02:Cashierscheck
 
     ''' <summary>
     ''' The two-sheet fields also hold IR-only images and cashier's check previews.

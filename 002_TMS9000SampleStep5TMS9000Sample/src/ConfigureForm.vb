@@ -397,9 +397,9 @@ Public Class ConfigureForm
 
         '----------------------------------------------------------------------------------------------
         ' Print
-        Dim nIndexPInteStation As Integer = GetValuePrintStationCombobox()
+        Dim nIndexPrintStation As Integer = GetValuePrintStationCombobox()
         ' Print number
-        If nIndexPInteStation = 1 Then
+        If nIndexPrintStation = 1 Then
             ' Cashier's Check
             udPrintingNumber.Enabled = True
         Else
@@ -409,7 +409,7 @@ Public Class ConfigureForm
         End If
 
         ' Scan
-        If nIndexPInteStation = 1 Then
+        If nIndexPrintStation = 1 Then
             ' Cashier's Check
             btnCheckScanning.Enabled = True
         Else

@@ -12,7 +12,7 @@ Friend Class CApp
     ''' which callback to invoke.
     ''' </summary>
     Public Const EXEC_SCAN_CARD As Byte = 1
-    Public Const EXEC_PRINT_CAHSHERSCHECK As Byte = 2
+    Public Const EXEC_PRINT_CASHIERSCHECK As Byte = 2
     Public Const EXEC_PRINT_RECEIPT As Byte = 3
 
     ' --- Call back process of "SetProcessErrorCallback"  ---
@@ -394,7 +394,7 @@ Friend Class CApp
 
     '/// Get the cashierscheck image
     Public Function GetCashierscheckImage(ByRef pCCImageResult As CImageResult) As ErrorCode
-        Return m_objImage.GetCashersCheckImage(pCCImageResult)
+        Return m_objImage.GetCashiersCheckImage(pCCImageResult)
     End Function
 
     Public Sub SetPhysicalEndorseCallback(ByVal cbPhysicalEndorseCB As CallbackProcPhysicalEndorse)
@@ -410,7 +410,7 @@ Friend Class CApp
     ''' Card scans ignore the event.
     ''' </summary>
     Private Sub StartEndorsement(ByVal nTransactionNumber As Integer, ByVal strPortName As String)
-        If m_byExecType = EXEC_PRINT_CAHSHERSCHECK Then
+        If m_byExecType = EXEC_PRINT_CASHIERSCHECK Then
             m_cbFuncCashierscheckCB()
         Else
             If m_byExecType = EXEC_PRINT_RECEIPT Then
@@ -456,7 +456,7 @@ Friend Class CApp
     Public Function PrintCashierscheck() As ErrorCode
         Dim eResult As ErrorCode = ErrorCode.Success
         Dim eScanAfterPrint As ScanEnable = ScanEnable.ENABLE
-        m_byExecType = EXEC_PRINT_CAHSHERSCHECK
+        m_byExecType = EXEC_PRINT_CASHIERSCHECK
 
         '// For check print
         eResult = m_objPrint.SetCashierscheckPrintSetting()

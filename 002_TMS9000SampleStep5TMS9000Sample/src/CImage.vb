@@ -23,7 +23,7 @@ Friend Class CImage
     ''' <summary>
     ''' A cashier's check scanned after printing is the last transaction, as a scanned check is.
     ''' </summary>
-    Public Function GetCashersCheckImage(ByRef objImageResult As CImageResult) As ErrorCode
+    Public Function GetCashiersCheckImage(ByRef objImageResult As CImageResult) As ErrorCode
         Return GetScanImage(objImageResult)
     End Function
 End Class

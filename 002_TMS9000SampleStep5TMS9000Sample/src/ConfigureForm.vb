@@ -205,7 +205,7 @@ Public Class ConfigureForm
         udPrintingNumber.Maximum = 255
         ' Minimum and Maximum are set first because a Value outside the range throws. The range 0
         ' to 255 matches the byte field, so Convert.ToByte in GetControlData cannot overflow.
-        udPrintingNumber.Value = m_objConfigData.byNumeric_Ptinting_Number
+        udPrintingNumber.Value = m_objConfigData.byNumeric_Printing_Number
     End Sub
 
     '--------------------------------
@@ -264,7 +264,7 @@ Public Class ConfigureForm
         ' Scan
         m_objConfigData.bCheck_Print_Scanning = btnCheckScanning.Checked
         ' Print number
-        m_objConfigData.byNumeric_Ptinting_Number = Convert.ToByte(udPrintingNumber.Value)
+        m_objConfigData.byNumeric_Printing_Number = Convert.ToByte(udPrintingNumber.Value)
     End Sub
 
     '--------------------------------
@@ -479,18 +479,18 @@ Public Class ConfigureForm
         ' The result is the position in the full six-item list, not in the current list. For
         ' example, 200dpi returns 3 even when it is item 2 of the Card list. This returns -1 when
         ' nothing is selected and Text is empty.
-        Dim strResolusion As String = cmbResolution.Text
-        If strResolusion.Equals("600dpi x 600dpi") = True Then
+        Dim strResolution As String = cmbResolution.Text
+        If strResolution.Equals("600dpi x 600dpi") = True Then
             Return 0
-        ElseIf strResolusion.Equals("300dpi x 300dpi") = True Then
+        ElseIf strResolution.Equals("300dpi x 300dpi") = True Then
             Return 1
-        ElseIf strResolusion.Equals("240dpi x 240dpi") = True Then
+        ElseIf strResolution.Equals("240dpi x 240dpi") = True Then
             Return 2
-        ElseIf strResolusion.Equals("200dpi x 200dpi") = True Then
+        ElseIf strResolution.Equals("200dpi x 200dpi") = True Then
             Return 3
-        ElseIf strResolusion.Equals("120dpi x 120dpi") = True Then
+        ElseIf strResolution.Equals("120dpi x 120dpi") = True Then
             Return 4
-        ElseIf strResolusion.Equals("100dpi x 100dpi") = True Then
+        ElseIf strResolution.Equals("100dpi x 100dpi") = True Then
             Return 5
         End If
         Return -1

@@ -14,7 +14,7 @@ Public Class StructByStep
     Public bCheck_MICR_SaveFile As Boolean = False
     Public nCombo_PrintStation As Integer = 0
     Public bCheck_Print_Scanning As Boolean = False
-    Public byNumeric_Ptinting_Number As Byte = 1
+    Public byNumeric_Printing_Number As Byte = 1
 
     Public bIsRollPaperSupported As Boolean = True
 
@@ -43,7 +43,7 @@ Public Class StructByStep
 
         nCombo_PrintStation = sData.nCombo_PrintStation
         bCheck_Print_Scanning = sData.bCheck_Print_Scanning
-        byNumeric_Ptinting_Number = sData.byNumeric_Ptinting_Number
+        byNumeric_Printing_Number = sData.byNumeric_Printing_Number
 
         bIsRollPaperSupported = sData.bIsRollPaperSupported
 

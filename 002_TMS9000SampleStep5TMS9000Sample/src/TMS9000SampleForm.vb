@@ -1274,7 +1274,7 @@ Public Partial Class TMS9000SampleForm
         End Select
 
         ' Set Printing Number
-        Call objPrintParam.SetPrintingNumber(objConfigData.byNumeric_Ptinting_Number)
+        Call objPrintParam.SetPrintingNumber(objConfigData.byNumeric_Printing_Number)
     End Sub
     Private Sub ConvertScanParamToConfigData(ByRef objScanParam As CScanParam, ByRef objConfigData As StructByStep)
         ' Check the parameter
@@ -1396,7 +1396,7 @@ Public Partial Class TMS9000SampleForm
         End If
 
         ' Get Printing Number
-        objConfigData.byNumeric_Ptinting_Number = objPrintParam.GetPrintingNumber
+        objConfigData.byNumeric_Printing_Number = objPrintParam.GetPrintingNumber
     End Sub
 #End Region
 
@@ -1683,7 +1683,7 @@ Public Partial Class TMS9000SampleForm
     ''' </summary>
     Private Sub DrawImage(ByVal stImage As PictureBox, ByVal biImage As Bitmap)
         ' Draw Image
-        Dim newHeigh As Integer = 0
+        Dim newHeight As Integer = 0
         Dim newWidth As Integer = 0
 
         ' Compares the two aspect ratios by cross-multiplying, so no floating point is needed.
@@ -1695,8 +1695,8 @@ Public Partial Class TMS9000SampleForm
             newWidth = (stImage.Height * biImage.Width) \ biImage.Height
             stImage.Image = New Bitmap(biImage, newWidth, stImage.Height)
         Else
-            newHeigh = (stImage.Width * biImage.Height) \ biImage.Width
-            stImage.Image = New Bitmap(biImage, stImage.Width, newHeigh)
+            newHeight = (stImage.Width * biImage.Height) \ biImage.Width
+            stImage.Image = New Bitmap(biImage, stImage.Width, newHeight)
         End If
 
     End Sub

@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class TMS9000SampleForm
 
     'private members
